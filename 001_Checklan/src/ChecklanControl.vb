@@ -26,6 +26,8 @@ Public Class ChecklanControl
     ''' back. That is how the Get calls below fill the caller's preallocated string.
     ''' </summary>
     Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Int32, ByVal lpFileName As String) As Int32
+    ' The same call with a null key name, which lists the key names of a section.
+    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As Int32, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Int32, ByVal lpFileName As String) As Int32
     Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Int32
     Public Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Int32, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Int32) As Int32
     Public Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Int32) As Int32
@@ -38,6 +40,14 @@ Public Class ChecklanControl
 
     Public ToolTip1 As System.Windows.Forms.ToolTip
     Private components As System.ComponentModel.IContainer
+
+    Public Sub New()
+        MyBase.New()
+
+        ' This call is required by the Component Designer.
+        InitializeComponent()
+
+    End Sub
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
@@ -332,6 +342,23 @@ Public Class ChecklanControl
 
     '-------------- utility functions
 
+    Private Function GetPath() As String
+        '------------------------------------------------------------------------------------------
+        ' Name ...........: GetPath
+        ' Description ....: Returns the folder the program was started from, without a trailing
+        '       separator, so callers append "\file".
+        '------------------------------------------------------------------------------------------
+        GetPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+    End Function
+
+    Private Function GetEXEName() As String
+        '------------------------------------------------------------------------------------------
+        ' Name ...........: GetEXEName
+        ' Description ....: Returns the program's file name without its extension.
+        '------------------------------------------------------------------------------------------
+        GetEXEName = Path.GetFileNameWithoutExtension(System.Reflection.Assembly.GetExecutingAssembly().Location)
+    End Function
+
     Private Function InField(ByVal sList As String, ByVal sWord As String) As Boolean
         '------------------------------------------------------------------------------------------
         ' Name ...........: InField
@@ -432,9 +459,9 @@ Public Class ChecklanControl
         ' short.
         Dim sInfo As New String(Chr(0), 32767)
         If sIniFile = "" Then sIniFile = IniFileName()
-        ' A Nothing key name asks for every key name in the section. Each name ends in a null, and
+        ' A null (0) key name asks for every key name in the section. Each name ends in a null, and
         ' the list ends with an extra null.
-        lSize = GetPrivateProfileString(sSectionName, vbNullString, "", sInfo, 32767, sIniFile)
+        lSize = GetPrivateProfileString(sSectionName, 0, "", sInfo, 32767, sIniFile)
         sInfo = Left(sInfo, lSize)
         ' Wrapping the name in nulls matches whole names only. For "LogFile\0IniFile\0", "IniFile"
         ' matches here but "File" does not.

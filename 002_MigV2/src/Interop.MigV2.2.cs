@@ -21,6 +21,12 @@ namespace MigV2
     public class MigBaseClass : _MigBase, MigBase, __MigBase_Event
     {
         
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void _VtblGap8_10();
+        
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void _VtblGap21_1();
+        
         /// <summary>
         /// Every extern member here uses InternalCall with no managed body, so the runtime forwards
         /// the call to the COM object. Each DispId must equal the value in the type library, or
@@ -188,6 +194,9 @@ namespace MigV2
         [DispId(1610809381)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string GetSqlDelimiter();
+        
+        public virtual extern event __MigBase_evMigProgressBaseEventHandler evMigProgressBase;
+        public virtual extern event __MigBase_evMigErrorBaseEventHandler evMigErrorBase;
     }
     
     /// <summary>
@@ -201,6 +210,9 @@ namespace MigV2
     [ComSourceInterfaces("MigV2.__MigOpsV1\0\0")]
     public class MigOpsV1Class : _MigOpsV1, MigOpsV1, __MigOpsV1_Event
     {
+        
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void _VtblGap8_1();
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809345)]
@@ -221,6 +233,9 @@ namespace MigV2
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809352)]
         public virtual extern int GetSourceTIMNames([In, Out, MarshalAs(UnmanagedType.Interface)] ref Collection theColl);
+        
+        public virtual extern event __MigOpsV1_evMigProgressEventHandler evMigProgress;
+        public virtual extern event __MigOpsV1_evMigErrorEventHandler evMigError;
     }
     
     [ComImport()]
@@ -230,6 +245,9 @@ namespace MigV2
     [ComSourceInterfaces("MigV2.__MigOpsV2\0\0")]
     public class MigOpsV2Class : _MigOpsV2, MigOpsV2, __MigOpsV2_Event
     {
+        
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        public virtual extern void _VtblGap18_1();
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809347)]
@@ -275,6 +293,9 @@ namespace MigV2
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809361)]
         public virtual extern int Recompute([Optional, DefaultParameterValue(false), In, Out] ref bool bUseHand);
+        
+        public virtual extern event __MigOpsV2_evMigProgressEventHandler evMigProgress;
+        public virtual extern event __MigOpsV2_evMigErrorEventHandler evMigError;
     }
 
     /// <summary>

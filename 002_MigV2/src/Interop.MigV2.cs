@@ -3,8 +3,10 @@
 namespace MigV2
 {
     using System;
+    using System.Collections.Generic;
     using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
+    using System.Runtime.InteropServices.ComTypes;
     using VBA;
     
     /// <summary>
@@ -183,6 +185,248 @@ namespace MigV2
             this.m_dwCookie = 0;
             this.m_evMigErrorBaseDelegate = null;
             this.m_evMigProgressBaseDelegate = null;
+        }
+    }
+    
+    /// <summary>
+    /// What every event provider does with its sink helpers. The provider is made over the COM
+    /// object and finds its connection point for one source interface; each handler added gets a
+    /// sink helper of its own, advised there with its cookie kept in the helper; removing the
+    /// handler unadvises that helper, and disposing the provider unadvises the rest.
+    /// </summary>
+    internal abstract class EventProvider<TSink> : IDisposable where TSink : class
+    {
+        
+        private readonly IConnectionPoint m_ConnectionPoint;
+        
+        private readonly List<TSink> m_aEventSinkHelpers = new List<TSink>();
+        
+        protected EventProvider(object pointContainer, Type sourceInterface)
+        {
+            Guid iid = sourceInterface.GUID;
+            ((IConnectionPointContainer)pointContainer).FindConnectionPoint(ref iid, out this.m_ConnectionPoint);
+        }
+        
+        /// <summary>
+        /// The helper's m_dwCookie field.
+        /// </summary>
+        protected abstract ref int Cookie(TSink sink);
+        
+        protected void Advise(TSink sink)
+        {
+            lock (this)
+            {
+                this.m_ConnectionPoint.Advise(sink, out this.Cookie(sink));
+                this.m_aEventSinkHelpers.Add(sink);
+            }
+        }
+        
+        /// <summary>
+        /// Unadvises the first helper that carries the handler; a handler never added is ignored.
+        /// </summary>
+        protected void Unadvise(Predicate<TSink> carriesHandler)
+        {
+            lock (this)
+            {
+                TSink sink = this.m_aEventSinkHelpers.Find(carriesHandler);
+                if (sink != null)
+                {
+                    this.m_aEventSinkHelpers.Remove(sink);
+                    this.m_ConnectionPoint.Unadvise(this.Cookie(sink));
+                    this.Cookie(sink) = 0;
+                }
+            }
+        }
+        
+        public void Dispose()
+        {
+            lock (this)
+            {
+                foreach (TSink sink in this.m_aEventSinkHelpers)
+                {
+                    this.m_ConnectionPoint.Unadvise(this.Cookie(sink));
+                    this.Cookie(sink) = 0;
+                }
+                this.m_aEventSinkHelpers.Clear();
+            }
+        }
+    }
+    
+    internal sealed class __MigOpsV1_EventProvider : EventProvider<__MigOpsV1_SinkHelper>, __MigOpsV1_Event
+    {
+        
+        public __MigOpsV1_EventProvider(object pointContainer) : base(pointContainer, typeof(__MigOpsV1))
+        {
+        }
+        
+        protected override ref int Cookie(__MigOpsV1_SinkHelper sink)
+        {
+            return ref sink.m_dwCookie;
+        }
+        
+        public event __MigOpsV1_evMigProgressEventHandler evMigProgress
+        {
+            add
+            {
+                __MigOpsV1_SinkHelper sink = new __MigOpsV1_SinkHelper();
+                sink.m_evMigProgressDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigProgressDelegate == value);
+            }
+        }
+        
+        public event __MigOpsV1_evMigErrorEventHandler evMigError
+        {
+            add
+            {
+                __MigOpsV1_SinkHelper sink = new __MigOpsV1_SinkHelper();
+                sink.m_evMigErrorDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigErrorDelegate == value);
+            }
+        }
+    }
+    
+    internal sealed class __MigOpsV2_EventProvider : EventProvider<__MigOpsV2_SinkHelper>, __MigOpsV2_Event
+    {
+        
+        public __MigOpsV2_EventProvider(object pointContainer) : base(pointContainer, typeof(__MigOpsV2))
+        {
+        }
+        
+        protected override ref int Cookie(__MigOpsV2_SinkHelper sink)
+        {
+            return ref sink.m_dwCookie;
+        }
+        
+        public event __MigOpsV2_evMigProgressEventHandler evMigProgress
+        {
+            add
+            {
+                __MigOpsV2_SinkHelper sink = new __MigOpsV2_SinkHelper();
+                sink.m_evMigProgressDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigProgressDelegate == value);
+            }
+        }
+        
+        public event __MigOpsV2_evMigErrorEventHandler evMigError
+        {
+            add
+            {
+                __MigOpsV2_SinkHelper sink = new __MigOpsV2_SinkHelper();
+                sink.m_evMigErrorDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigErrorDelegate == value);
+            }
+        }
+    }
+    
+    internal sealed class __Migrate_EventProvider : EventProvider<__Migrate_SinkHelper>, __Migrate_Event
+    {
+        
+        public __Migrate_EventProvider(object pointContainer) : base(pointContainer, typeof(__Migrate))
+        {
+        }
+        
+        protected override ref int Cookie(__Migrate_SinkHelper sink)
+        {
+            return ref sink.m_dwCookie;
+        }
+        
+        public event __Migrate_evMigProgressEventHandler evMigProgress
+        {
+            add
+            {
+                __Migrate_SinkHelper sink = new __Migrate_SinkHelper();
+                sink.m_evMigProgressDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigProgressDelegate == value);
+            }
+        }
+        
+        public event __Migrate_evMigOverallProgressEventHandler evMigOverallProgress
+        {
+            add
+            {
+                __Migrate_SinkHelper sink = new __Migrate_SinkHelper();
+                sink.m_evMigOverallProgressDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigOverallProgressDelegate == value);
+            }
+        }
+        
+        public event __Migrate_evMigErrorEventHandler evMigError
+        {
+            add
+            {
+                __Migrate_SinkHelper sink = new __Migrate_SinkHelper();
+                sink.m_evMigErrorDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigErrorDelegate == value);
+            }
+        }
+    }
+    
+    internal sealed class __MigBase_EventProvider : EventProvider<__MigBase_SinkHelper>, __MigBase_Event
+    {
+        
+        public __MigBase_EventProvider(object pointContainer) : base(pointContainer, typeof(__MigBase))
+        {
+        }
+        
+        protected override ref int Cookie(__MigBase_SinkHelper sink)
+        {
+            return ref sink.m_dwCookie;
+        }
+        
+        public event __MigBase_evMigProgressBaseEventHandler evMigProgressBase
+        {
+            add
+            {
+                __MigBase_SinkHelper sink = new __MigBase_SinkHelper();
+                sink.m_evMigProgressBaseDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigProgressBaseDelegate == value);
+            }
+        }
+        
+        public event __MigBase_evMigErrorBaseEventHandler evMigErrorBase
+        {
+            add
+            {
+                __MigBase_SinkHelper sink = new __MigBase_SinkHelper();
+                sink.m_evMigErrorBaseDelegate = value;
+                this.Advise(sink);
+            }
+            remove
+            {
+                this.Unadvise(sink => sink.m_evMigErrorBaseDelegate == value);
+            }
         }
     }
     

@@ -122,6 +122,9 @@ namespace MigV2
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x60070034)]
         public virtual extern void CreateNewDatabaseNames([MarshalAs(UnmanagedType.BStr), In, Out] ref string NewSrc, [MarshalAs(UnmanagedType.BStr), In, Out] ref string NewTrg);
+        public virtual extern event __Migrate_evMigProgressEventHandler evMigProgress;
+        public virtual extern event __Migrate_evMigOverallProgressEventHandler evMigOverallProgress;
+        public virtual extern event __Migrate_evMigErrorEventHandler evMigError;
     }
 
     /// <summary>
