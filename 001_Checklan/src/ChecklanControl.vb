@@ -345,7 +345,7 @@ Public Class ChecklanControl
     Private Function GetPath() As String
         '------------------------------------------------------------------------------------------
         ' Name ...........: GetPath
-        ' Description ....: Returns the folder the program was started from, without a trailing
+        ' Description ....: Returns the folder that holds the program, without a trailing
         '       separator, so callers append "\file".
         '------------------------------------------------------------------------------------------
         GetPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
