@@ -43,7 +43,7 @@ namespace MigV2
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809351)]
-        public virtual extern void TimSchemaRead([In, Out, MarshalAs(UnmanagedType.Interface)] ref MigSchemaTim theTim);
+        public virtual extern void TimSchemaRead([MarshalAs(UnmanagedType.Interface)] ref MigSchemaTim theTim);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809352)]
@@ -57,7 +57,7 @@ namespace MigV2
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809353)]
         [return: MarshalAs(UnmanagedType.BStr)]
-        public virtual extern string CreateDDL([In, Out, MarshalAs(UnmanagedType.Interface)] ref MigSchemaTbl migTable);
+        public virtual extern string CreateDDL([MarshalAs(UnmanagedType.Interface)] ref MigSchemaTbl migTable);
         
         /// <summary>
         /// SqlDataType is by reference even though it is an input to the mapping, so a changed
@@ -71,7 +71,7 @@ namespace MigV2
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809355)]
         [return: MarshalAs(UnmanagedType.Struct)]
-        public virtual extern object SetOwner([In, Out, MarshalAs(UnmanagedType.BStr)] ref string Name);
+        public virtual extern object SetOwner([MarshalAs(UnmanagedType.BStr)] ref string Name);
         
         /// <summary>
         /// All four parameters are passed by reference, so the COM side can write ErrCode and
@@ -80,7 +80,7 @@ namespace MigV2
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809356)]
-        public virtual extern void RunSQL([In, Out, MarshalAs(UnmanagedType.BStr)] ref string Sql, [Optional, In, Out] ref bool bUseErrorMask, [Optional, DefaultParameterValue(0), In, Out] ref int ErrCode, [Optional, DefaultParameterValue(""), In, Out, MarshalAs(UnmanagedType.BStr)] ref string ErrMsg);
+        public virtual extern void RunSQL([MarshalAs(UnmanagedType.BStr)] ref string Sql, [Optional, In, Out] ref bool bUseErrorMask, [Optional, DefaultParameterValue(0), In, Out] ref int ErrCode, [Optional, DefaultParameterValue(""), MarshalAs(UnmanagedType.BStr)] ref string ErrMsg);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809357)]
@@ -96,7 +96,7 @@ namespace MigV2
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809360)]
-        public virtual extern int DSN_DataBaseRename([In, Out, MarshalAs(UnmanagedType.BStr)] ref string newName);
+        public virtual extern int DSN_DataBaseRename([MarshalAs(UnmanagedType.BStr)] ref string newName);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809363)]
@@ -121,7 +121,7 @@ namespace MigV2
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809367)]
-        public virtual extern int Databases([In, Out, MarshalAs(UnmanagedType.Interface)] ref Collection theColl, [Optional, In, Out, MarshalAs(UnmanagedType.BStr)] ref string DefaultDB);
+        public virtual extern int Databases([MarshalAs(UnmanagedType.Interface)] ref Collection theColl, [Optional, MarshalAs(UnmanagedType.BStr)] ref string DefaultDB);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809368)]
@@ -152,16 +152,16 @@ namespace MigV2
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809373)]
-        public virtual extern int RowCount([In, Out, MarshalAs(UnmanagedType.BStr)] ref string TableName);
+        public virtual extern int RowCount([MarshalAs(UnmanagedType.BStr)] ref string TableName);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809374)]
-        public virtual extern bool IsReposTable([In, Out, MarshalAs(UnmanagedType.BStr)] ref string Name);
+        public virtual extern bool IsReposTable([MarshalAs(UnmanagedType.BStr)] ref string Name);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809375)]
         [return: MarshalAs(UnmanagedType.BStr)]
-        public virtual extern string SterilizeSql([In, Out, MarshalAs(UnmanagedType.BStr)] ref string theStr);
+        public virtual extern string SterilizeSql([MarshalAs(UnmanagedType.BStr)] ref string theStr);
         
         /// <summary>
         /// Unlike the other string parameters, theStr is passed by value and is only marshalled in,
@@ -170,7 +170,7 @@ namespace MigV2
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809376)]
         [return: MarshalAs(UnmanagedType.BStr)]
-        public virtual extern string ReplaceAll([In, MarshalAs(UnmanagedType.BStr)] string theStr, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string Src, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string Trg);
+        public virtual extern string ReplaceAll([In, MarshalAs(UnmanagedType.BStr)] string theStr, [MarshalAs(UnmanagedType.BStr)] ref string Src, [MarshalAs(UnmanagedType.BStr)] ref string Trg);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809377)]
@@ -179,11 +179,11 @@ namespace MigV2
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809378)]
-        public virtual extern bool CollExists([In, Out, MarshalAs(UnmanagedType.Interface)] ref Collection theColl, [In, Out, MarshalAs(UnmanagedType.Struct)] ref object theKey);
+        public virtual extern bool CollExists([MarshalAs(UnmanagedType.Interface)] ref Collection theColl, [In, Out, MarshalAs(UnmanagedType.Struct)] ref object theKey);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809379)]
-        public virtual extern bool ItemExistsInTables([In, Out, MarshalAs(UnmanagedType.Interface)] ref RDO.rdoTables theTables, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string theKey);
+        public virtual extern bool ItemExistsInTables([MarshalAs(UnmanagedType.Interface)] ref RDO.rdoTables theTables, [MarshalAs(UnmanagedType.BStr)] ref string theKey);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809380)]
@@ -228,11 +228,11 @@ namespace MigV2
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809351)]
-        public virtual extern void TimsSchemaRead([In, Out, MarshalAs(UnmanagedType.Interface)] ref Collection collTIMNames);
+        public virtual extern void TimsSchemaRead([MarshalAs(UnmanagedType.Interface)] ref Collection collTIMNames);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809352)]
-        public virtual extern int GetSourceTIMNames([In, Out, MarshalAs(UnmanagedType.Interface)] ref Collection theColl);
+        public virtual extern int GetSourceTIMNames([MarshalAs(UnmanagedType.Interface)] ref Collection theColl);
         
         public virtual extern event __MigOpsV1_evMigProgressEventHandler evMigProgress;
         public virtual extern event __MigOpsV1_evMigErrorEventHandler evMigError;
@@ -264,7 +264,7 @@ namespace MigV2
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809349)]
-        public virtual extern int ReposCreate([Optional, In, Out, MarshalAs(UnmanagedType.BStr)] ref string HardString, [Optional, In, Out] ref bool bRelease);
+        public virtual extern int ReposCreate([Optional, MarshalAs(UnmanagedType.BStr)] ref string HardString, [Optional, In, Out] ref bool bRelease);
         
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809350)]
@@ -327,7 +327,7 @@ namespace MigV2
         [MethodImpl(MethodImplOptions.InternalCall)]
         [SpecialName]
         [DispId(1745027072)]
-        public virtual extern void set_TIMs([In, Out, MarshalAs(UnmanagedType.Interface)] ref Collection p0);
+        public virtual extern void set_TIMs([MarshalAs(UnmanagedType.Interface)] ref Collection p0);
     }
     
     [ComImport()]
@@ -392,6 +392,6 @@ namespace MigV2
         [MethodImpl(MethodImplOptions.InternalCall)]
         [SpecialName]
         [DispId(1745027072)]
-        public virtual extern void set_Key([In, Out, MarshalAs(UnmanagedType.Interface)] ref MigSchemaKey p0);
+        public virtual extern void set_Key([MarshalAs(UnmanagedType.Interface)] ref MigSchemaKey p0);
     }
 }

@@ -47,7 +47,7 @@ namespace MigV2
 		/// </summary>
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809351)]
-		void TimSchemaRead([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref MigSchemaTim theTim);
+		void TimSchemaRead([MarshalAs(UnmanagedType.Interface)] ref MigSchemaTim theTim);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809352)]
@@ -57,7 +57,7 @@ namespace MigV2
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809353)]
 		[return: MarshalAs(UnmanagedType.BStr)]
-		string CreateDDL([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref MigSchemaTbl migTable);
+		string CreateDDL([MarshalAs(UnmanagedType.Interface)] ref MigSchemaTbl migTable);
 		
 		/// <summary>
 		/// SqlDataType is ByRef and may be changed by the call, so pass a local copy if the
@@ -71,7 +71,7 @@ namespace MigV2
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809355)]
 		[return: MarshalAs(UnmanagedType.Struct)]
-		object SetOwner([In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string Name);
+		object SetOwner([MarshalAs(UnmanagedType.BStr)] ref string Name);
 		
 		/// <summary>
 		/// Every parameter is ByRef, so the component may write back into Sql, bUseErrorMask,
@@ -80,7 +80,7 @@ namespace MigV2
 		/// </summary>
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809356)]
-		void RunSQL([In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string Sql, [In] [Out, Optional] ref bool bUseErrorMask, [In] [Out, Optional, DefaultParameterValue(0)] ref int ErrCode, [In] [Out, Optional, DefaultParameterValue("")] [MarshalAs(UnmanagedType.BStr)] ref string ErrMsg);
+		void RunSQL([MarshalAs(UnmanagedType.BStr)] ref string Sql, [In] [Out, Optional] ref bool bUseErrorMask, [In] [Out, Optional, DefaultParameterValue(0)] ref int ErrCode, [Optional, DefaultParameterValue("")] [MarshalAs(UnmanagedType.BStr)] ref string ErrMsg);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809357)]
@@ -96,7 +96,7 @@ namespace MigV2
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809360)]
-		int DSN_DataBaseRename([In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string newName);
+		int DSN_DataBaseRename([MarshalAs(UnmanagedType.BStr)] ref string newName);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809363)]
@@ -121,7 +121,7 @@ namespace MigV2
 		/// </summary>
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809367)]
-		int Databases([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref VBA.Collection theColl, [In] [Out, Optional] [MarshalAs(UnmanagedType.BStr)] ref string DefaultDB);
+		int Databases([MarshalAs(UnmanagedType.Interface)] ref VBA.Collection theColl, [Optional] [MarshalAs(UnmanagedType.BStr)] ref string DefaultDB);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809368)]
@@ -152,16 +152,16 @@ namespace MigV2
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809373)]
-		int RowCount([In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string TableName);
+		int RowCount([MarshalAs(UnmanagedType.BStr)] ref string TableName);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809374)]
-		bool IsReposTable([In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string Name);
+		bool IsReposTable([MarshalAs(UnmanagedType.BStr)] ref string Name);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809375)]
 		[return: MarshalAs(UnmanagedType.BStr)]
-		string SterilizeSql([In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string theStr);
+		string SterilizeSql([MarshalAs(UnmanagedType.BStr)] ref string theStr);
 		
 		/// <summary>
 		/// theStr is passed by value while Src and Trg are ByRef; keep that mix, because the
@@ -170,7 +170,7 @@ namespace MigV2
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809376)]
 		[return: MarshalAs(UnmanagedType.BStr)]
-		string ReplaceAll([In] [MarshalAs(UnmanagedType.BStr)] string theStr, [In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string Src, [In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string Trg);
+		string ReplaceAll([In] [MarshalAs(UnmanagedType.BStr)] string theStr, [MarshalAs(UnmanagedType.BStr)] ref string Src, [MarshalAs(UnmanagedType.BStr)] ref string Trg);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809377)]
@@ -179,11 +179,11 @@ namespace MigV2
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809378)]
-		bool CollExists([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref VBA.Collection theColl, [In] [Out] [MarshalAs(UnmanagedType.Struct)] ref object theKey);
+		bool CollExists([MarshalAs(UnmanagedType.Interface)] ref VBA.Collection theColl, [In] [Out] [MarshalAs(UnmanagedType.Struct)] ref object theKey);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809379)]
-		bool ItemExistsInTables([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref RDO.rdoTables theTables, [In] [Out] [MarshalAs(UnmanagedType.BStr)] ref string theKey);
+		bool ItemExistsInTables([MarshalAs(UnmanagedType.Interface)] ref RDO.rdoTables theTables, [MarshalAs(UnmanagedType.BStr)] ref string theKey);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809380)]
@@ -218,11 +218,11 @@ namespace MigV2
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809351)]
-		void TimsSchemaRead([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref VBA.Collection collTIMNames);
+		void TimsSchemaRead([MarshalAs(UnmanagedType.Interface)] ref VBA.Collection collTIMNames);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809352)]
-		int GetSourceTIMNames([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref VBA.Collection theColl);
+		int GetSourceTIMNames([MarshalAs(UnmanagedType.Interface)] ref VBA.Collection theColl);
 	}
 	
 	/// <IID>{80A922D9-00B2-11D2-A813-00805F9FDEC9}</IID>
@@ -251,7 +251,7 @@ namespace MigV2
 		/// </summary>
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809349)]
-		int ReposCreate([In] [Out, Optional] [MarshalAs(UnmanagedType.BStr)] ref string HardString, [In] [Out, Optional] ref bool bRelease);
+		int ReposCreate([Optional] [MarshalAs(UnmanagedType.BStr)] ref string HardString, [In] [Out, Optional] ref bool bRelease);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1610809350)]
@@ -299,7 +299,7 @@ namespace MigV2
 		/// </summary>
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1745027072)]
-		void set_TIMs([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref VBA.Collection p0);
+		void set_TIMs([MarshalAs(UnmanagedType.Interface)] ref VBA.Collection p0);
 		
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
 		[DispId(1745027072)]
@@ -350,7 +350,7 @@ namespace MigV2
         /// </summary>
         [DispId(1745027072)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
-		void set_Key([In] [Out] [MarshalAs(UnmanagedType.Interface)] ref MigSchemaKey p0);
+		void set_Key([MarshalAs(UnmanagedType.Interface)] ref MigSchemaKey p0);
 		
 		[DispId(1745027072)]
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

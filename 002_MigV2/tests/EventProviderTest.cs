@@ -63,7 +63,7 @@ namespace MigV2.Tests
             Assert.Equal(new[] { "base 1", "v1 1", "v2 1" }, seen);
         }
 
-        [Fact(Skip = Platform.MonoDropsInValues)]
+        [Fact]
         public void ProvidersHandOnProgress()
         {
             MigrateClass migrate = new MigrateClass();

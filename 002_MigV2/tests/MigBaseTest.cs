@@ -32,7 +32,7 @@ namespace MigV2.Tests
             Assert.Equal(2, migBase.MigOpen());
         }
 
-        [Fact(Skip = Platform.MonoDropsInValues)]
+        [Fact]
         public void SchemaAndSqlOperationsKeepWhatTheyWereGiven()
         {
             MigBase migBase = new MigBase();

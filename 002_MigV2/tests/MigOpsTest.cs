@@ -23,7 +23,7 @@ namespace MigV2.Tests
             Assert.NotNull(v2.RTimSchemaGenerate());
         }
 
-        [Fact(Skip = Platform.MonoDropsInValues)]
+        [Fact]
         public void OperationsWorkOnTheTimsAndRepositoriesGiven()
         {
             MigOpsV1 v1 = new MigOpsV1();

@@ -30,7 +30,7 @@ namespace MigV2.Tests
         {
         }
 
-        [Fact(Skip = Platform.MonoDropsInValues)]
+        [Fact]
         public void SchemaObjectsGiveBackWhatWasSet()
         {
             MigSchema schema = new MigSchema();

@@ -27,7 +27,7 @@ namespace MigV2.Tests
             Assert.Equal(EMigVersion.eMigVersionNone, migrate.RepositoryDatabaseVersion(ref target));
         }
 
-        [Fact(Skip = Platform.MonoDropsInValues)]
+        [Fact]
         public void SessionMigratesTheTimsBetweenTheDatabasesItWasGiven()
         {
             Migrate migrate = new Migrate();

@@ -10,7 +10,7 @@ namespace MigV2.Tests
             MigV2Server.Registration.RegisterAll();
         }
 
-        [Fact(Skip = Platform.MonoDropsInValues)]
+        [Fact]
         public void SplitsALineAtTheTokenSeparatorsAndTheTrash()
         {
             StrParse parser = new StrParse();
