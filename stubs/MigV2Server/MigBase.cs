@@ -129,7 +129,7 @@ namespace MigV2Server
 
         public void MigClose() { this.opened = Math.Max(this.opened - 1, 0); }
 
-        public bool IsReallyJet() { return this.database.EndsWith(".mdb", StringComparison.OrdinalIgnoreCase); }
+        public bool IsReallyJet() { return MigrateServer.IsJetFile(this.database); }
 
         public int Databases(ref VBA.Collection theColl, ref string DefaultDB)
         {

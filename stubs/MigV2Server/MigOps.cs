@@ -17,7 +17,7 @@ namespace MigV2Server
         public virtual void _VtblGap8_1() { }
 
         /// <summary>True when a TIM read lies in a Jet (.mdb) file.</summary>
-        public bool IsJet() { return this.tims.Any(name => name.EndsWith(".mdb", StringComparison.OrdinalIgnoreCase)); }
+        public bool IsJet() { return this.tims.Any(MigrateServer.IsJetFile); }
 
         public void ResetData() { this.tims.Clear(); }
 
@@ -55,7 +55,7 @@ namespace MigV2Server
         }
 
         /// <summary>True when a repository lies in a Jet (.mdb) file.</summary>
-        public bool IsJet() { return this.repositories.Any(name => name.EndsWith(".mdb", StringComparison.OrdinalIgnoreCase)); }
+        public bool IsJet() { return this.repositories.Any(MigrateServer.IsJetFile); }
 
         /// <summary>Creates the named repository, released or not; returns how many there are.</summary>
         public int ReposCreate(ref string HardString, ref bool bRelease)

@@ -13,6 +13,12 @@ namespace MigV2Server
         /// <summary>The evMigError id for a call given nothing to work on.</summary>
         public const int ErrNothingGiven = 1;
 
+        /// <summary>True when the named database lies in a Jet (.mdb) file.</summary>
+        internal static bool IsJetFile(string name)
+        {
+            return name.EndsWith(".mdb", StringComparison.OrdinalIgnoreCase);
+        }
+
         private readonly List<string> migrated = new List<string>();
 
         private readonly List<string> repositories = new List<string>();
