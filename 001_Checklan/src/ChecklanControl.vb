@@ -104,6 +104,7 @@ Public Class ChecklanControl
         End If
 
         isPaused = False
+        Timer1.Enabled = True
         EventLog.WriteEntry("Checklan Control Service Continued at " & _
          DateTime.Now.ToString())
 
@@ -119,6 +120,7 @@ Public Class ChecklanControl
         End If
 
         isPaused = True
+        Timer1.Enabled = False
 
         EventLog.WriteEntry("Checklan Control Service was Paused at " & _
          DateTime.Now.ToString())
@@ -203,11 +205,11 @@ Public Class ChecklanControl
         ' A missing file reports its time as the 1601 file-time epoch shown in local time. When
         ' this pass and the previous one both saw that exact text, the check ends early, skipping
         ' the restart and the 60-second wait, and the saved value is left unchanged.
-        If lCheckfile = "01/01/1601 01:00:00" And LiCheckfile = "01/01/1601 01:00:00" Then
-            Timer1.Enabled = True
+        If lCheckfile = DateTime.FromFileTime(0).ToString() And LiCheckfile = DateTime.FromFileTime(0).ToString() Then
+            Timer1.Enabled = Not isPaused
             Exit Sub
-        ElseIf lCheckfile = "01/01/0001 00:00:00" And LiCheckfile = "01/01/0001 00:00:00" Then
-            Timer1.Enabled = True
+        ElseIf lCheckfile = DateTime.MinValue.ToString() And LiCheckfile = DateTime.MinValue.ToString() Then
+            Timer1.Enabled = Not isPaused
             Exit Sub
         End If
 
@@ -221,9 +223,9 @@ Public Class ChecklanControl
             End With
 
             ' If either command cannot be launched, the error is logged only when it has a Source,
-            ' and the pass still goes on to the wait.
+            ' and the pass still goes on to the wait. Start waits until the stop call has returned.
             Try
-                lTime = Shell(sStopCall, vbMinimizedFocus)
+                lTime = Shell(sStopCall, vbMinimizedFocus, True)
                 lTime = Shell(sStartCall, vbMinimizedFocus)
             Catch ex As System.Exception
                 If ex.Source.ToString <> "" Then
@@ -240,8 +242,9 @@ Public Class ChecklanControl
         ' same value read before the sleep. The next pass compares its fresh reading against it.
         LiCheckfile = logFile.LastWriteTime.ToString()
 
-        ' The next pass starts about 60 seconds after this one ends, not on a fixed schedule.
-        Timer1.Enabled = True
+        ' The next pass starts about 60 seconds after this one ends, not on a fixed schedule, and
+        ' not while the service is paused.
+        Timer1.Enabled = Not isPaused
 
     End Sub
 
@@ -271,8 +274,8 @@ Public Class ChecklanControl
 
         DBfile = New FileInfo(sCheckfile)
         LsCheckfile = DBfile.LastAccessTime.ToString()
-        If LsCheckfile = "01/01/1601 01:00:00" And LiCheckfile = "01/01/1601 01:00:00" Then
-            Timer1.Enabled = True
+        If LsCheckfile = DateTime.FromFileTime(0).ToString() And LiCheckfile = DateTime.FromFileTime(0).ToString() Then
+            Timer1.Enabled = Not isPaused
             Exit Sub
         End If
 
@@ -283,7 +286,7 @@ Public Class ChecklanControl
             End With
 
             Try
-                lTime = Shell(sStopCall, vbMinimizedFocus)
+                lTime = Shell(sStopCall, vbMinimizedFocus, True)
                 lTime = Shell(sStartCall, vbMinimizedFocus)
             Catch ex As System.Exception
                 If ex.Source.ToString <> "" Then
@@ -296,7 +299,7 @@ Public Class ChecklanControl
         System.Threading.Thread.Sleep(300000)
 
         LiCheckfile = DBfile.LastAccessTime.ToString()
-        Timer1.Enabled = True
+        Timer1.Enabled = Not isPaused
 
     End Sub
 
@@ -465,9 +468,9 @@ Public Class ChecklanControl
         sInfo = Left(sInfo, lSize)
         ' Wrapping the name in nulls matches whole names only. For "LogFile\0IniFile\0", "IniFile"
         ' matches here but "File" does not.
-        If InStr(sInfo, Chr(0) + sKeyName + Chr(0)) = 0 Then
+        If InStr(LCase(sInfo), Chr(0) + LCase(sKeyName) + Chr(0)) = 0 Then
             ' The first name has no null before it, so it is matched at position 1 instead.
-            If InStr(sInfo, sKeyName + Chr(0)) = 1 Then
+            If InStr(LCase(sInfo), LCase(sKeyName) + Chr(0)) = 1 Then
                 KeyExists = True
             Else
                 KeyExists = False

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Log control: each pass compares the write time of today's MMddyyyy-checkengine.log with the
 ''' one the pass before saved, and restarts the engine through sc when it has not moved. A pass
-''' sleeps 65 s, so this one test walks every branch with one control.
+''' sleeps 65 s, so this one test walks every branch, pause and continue too, with one control.
 ''' </summary>
 Public Class LogControlTest
     Const Restarted As String = " # Checklan Engine restarted by Checklan Log Control"
@@ -17,30 +17,47 @@ Public Class LogControlTest
         Assert.Equal("", ScCalls())
 
         Pass(control)
-        Assert.Contains("stop Checklan Engine" & vbLf, ScCalls())
-        Assert.Contains("start Checklan Engine" & vbLf, ScCalls())
+        ' The stand-in's stop takes a second; start comes only after it.
+        Assert.Equal("stop Checklan Engine" & vbLf & "start Checklan Engine" & vbLf, ScCalls())
         Assert.Equal(nEntries + 1, EntriesWith(Restarted))
 
         File.SetLastWriteTime(sLog, Now.AddMinutes(1))
         Pass(control)
         Assert.Equal("", ScCalls())
 
-        ' A missing log reads as the 1601 text: seen on two passes, the second ends early.
-        File.Delete(sLog)
-        Pass(control)
-        Dim watch As Stopwatch = Stopwatch.StartNew()
-        Pass(control)
-        Assert.InRange(watch.Elapsed, TimeSpan.FromSeconds(5), TimeSpan.FromSeconds(30))
+        ' Paused, the timer stops, and a pass already under way leaves it stopped; continue starts it.
+        TimerOf(control).Enabled = True
+        Handle(control, "OnPause")
+        Assert.False(TimerOf(control).Enabled)
+
+        ' A missing log reads as the file-time epoch, in this machine's zone and date format (here
+        ' German): seen on two passes, the second ends early.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            File.Delete(sLog)
+            Assert.False(Pass(control))
+            Handle(control, "OnContinue")
+            Assert.True(TimerOf(control).Enabled)
+            HoldTimer(control)
+            Dim watch As Stopwatch = Stopwatch.StartNew()
+            Pass(control)
+            Assert.InRange(watch.Elapsed, TimeSpan.FromSeconds(5), TimeSpan.FromSeconds(30))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Assert.Equal("", ScCalls())
         Assert.Equal(nEntries + 1, EntriesWith(Restarted))
     End Sub
 
-    ' One timer pass, with what sc recorded cleared before it.
-    Private Sub Pass(ByVal control As ChecklanControl)
+    ' One timer pass, with what sc recorded cleared before it. Returns whether the pass left the
+    ' timer on.
+    Private Function Pass(ByVal control As ChecklanControl) As Boolean
         File.Delete(ScCallsFile)
         control.GoService()
+        Pass = TimerOf(control).Enabled
         HoldTimer(control)
-    End Sub
+    End Function
 End Class
 
 ''' <summary>

@@ -16,8 +16,17 @@ Friend Module Harness
     End Function
 
     Public Sub HoldTimer(ByVal control As ChecklanControl)
+        TimerOf(control).Enabled = False
+    End Sub
+
+    Public Function TimerOf(ByVal control As ChecklanControl) As System.Timers.Timer
         Dim timer As PropertyInfo = GetType(ChecklanControl).GetProperty("Timer1", BindingFlags.Instance Or BindingFlags.NonPublic)
-        CType(timer.GetValue(control), System.Timers.Timer).Enabled = False
+        Return CType(timer.GetValue(control), System.Timers.Timer)
+    End Function
+
+    ' Calls a handler that the control manager calls (OnPause, OnContinue).
+    Public Sub Handle(ByVal control As ChecklanControl, ByVal sHandler As String)
+        GetType(ChecklanControl).GetMethod(sHandler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, Nothing)
     End Sub
 
     ' How many event-log entries in the folder hold the text.
