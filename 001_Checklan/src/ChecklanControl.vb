@@ -177,7 +177,6 @@ Public Class ChecklanControl
         ' longer than the 60-second interval, so the timer stays off to stop passes overlapping on
         ' the shared Static values.
         Timer1.Enabled = False
-        Dim lTime As Integer
         Dim sCheckfile As String
         Static lCheckfile As String
         Static LiCheckfile As String
@@ -191,14 +190,14 @@ Public Class ChecklanControl
         Dim sStopCall As String
         Dim sStartCall As String
 
-        sStopCall = "" & GetPath() & "\sc stop ""Checklan Engine"""
+        sStopCall = GetPath() & "\sc stop ""Checklan Engine"""
         'This is used to determine if the engine service has quit,
         ' by monitoring the dated -checkengine.log file and seeing if the
         ' LastWriteTime has changed since the last check
         System.Threading.Thread.Sleep(5000)
-        sStartCall = "" & GetPath() & "\sc start ""Checklan Engine"""
+        sStartCall = GetPath() & "\sc start ""Checklan Engine"""
 
-        sCheckfile = "" & GetPath() & "\" & sCheckfiletoday & "-checkengine.log"
+        sCheckfile = GetPath() & "\" & sCheckfiletoday & "-checkengine.log"
         logFile = New FileInfo(sCheckfile)
         lCheckfile = logFile.LastWriteTime.ToString()
 
@@ -218,20 +217,17 @@ Public Class ChecklanControl
         ' is Nothing, which never equals a date string, so no restart happens then.
         If lCheckfile = LiCheckfile Then
 
-            With Me
-                EventLog.WriteEntry(" # Checklan Engine restarted by Checklan Log Control")
-            End With
+            EventLog.WriteEntry(" # Checklan Engine restarted by Checklan Log Control")
 
             ' If either command cannot be launched, the error is logged only when it has a Source,
             ' and the pass still goes on to the wait. Start waits until the stop call has returned.
             Try
-                lTime = Shell(sStopCall, vbMinimizedFocus, True)
-                lTime = Shell(sStartCall, vbMinimizedFocus)
+                Shell(sStopCall, vbMinimizedFocus, True)
+                Shell(sStartCall, vbMinimizedFocus)
             Catch ex As System.Exception
                 If ex.Source.ToString <> "" Then
                     EventLog.WriteEntry("System.Exception " + ex.Source.ToString())
                 End If
-            Finally
             End Try
         End If
         ' Holds the timer off for a minute, which also gives a restarted engine time to write
@@ -260,17 +256,16 @@ Public Class ChecklanControl
         Dim sCheckfile As String, DBfile As FileInfo
         Static LsCheckfile As String
         Static LiCheckfile As String
-        Dim lTime As Integer
         Dim sStopCall As String, sStartCall As String
 
-        sStopCall = "" & GetPath() & "\sc stop ""Checklan Engine"""
+        sStopCall = GetPath() & "\sc stop ""Checklan Engine"""
         ' By monitoring the Schedule.mdb file and seeing if the 
         ' LastAccessTime has changed. We can determine if DB is in Lock
         ' status
         System.Threading.Thread.Sleep(5000)
-        sStartCall = "" & GetPath() & "\sc start ""Checklan Engine"""
+        sStartCall = GetPath() & "\sc start ""Checklan Engine"""
 
-        sCheckfile = "" & GetPath() & "\Databases\Schedule.mdb"
+        sCheckfile = GetPath() & "\Databases\Schedule.mdb"
 
         DBfile = New FileInfo(sCheckfile)
         LsCheckfile = DBfile.LastAccessTime.ToString()
@@ -281,18 +276,15 @@ Public Class ChecklanControl
 
         If LsCheckfile = LiCheckfile Then
 
-            With Me
-                EventLog.WriteEntry(" # Checklan Engine restarted by Checklan Lock Control")
-            End With
+            EventLog.WriteEntry(" # Checklan Engine restarted by Checklan Lock Control")
 
             Try
-                lTime = Shell(sStopCall, vbMinimizedFocus, True)
-                lTime = Shell(sStartCall, vbMinimizedFocus)
+                Shell(sStopCall, vbMinimizedFocus, True)
+                Shell(sStartCall, vbMinimizedFocus)
             Catch ex As System.Exception
                 If ex.Source.ToString <> "" Then
                     EventLog.WriteEntry("System.Exception " + ex.Source.ToString())
                 End If
-            Finally
             End Try
         End If
         ' 300000 ms is 5 minutes.
@@ -310,8 +302,6 @@ Public Class ChecklanControl
         '       INI file as [appname].
         ' Parameters  ....: sLogText - object text to write to the log file
         '----------------------------------------------------------------
-        Dim sLogFile As String, sDate As String
-        Dim aiFreeFileNum(0 To 0) As Integer
 
         Try
             ' A blank or missing LogFile key turns logging off. The INI file is found and read
@@ -337,8 +327,7 @@ Public Class ChecklanControl
 
         Finally
             ' This close runs even when the open failed.
-            aiFreeFileNum(0) = 1
-            FileClose(aiFreeFileNum)
+            FileClose(1)
         End Try
 
     End Sub
@@ -571,10 +560,9 @@ Public Class ChecklanControl
         ' Remarks ........: If the key exists, it just replaces the contents.
         '       If the key does not exist, it creates the key with the specified value.
         '------------------------------------------------------------------------------------------
-        Dim n As Integer
         If sIniFile = "" Then sIniFile = IniFileName()
 
-        n = WritePrivateProfileString(sSection, sKey, sValue, sIniFile)
+        WritePrivateProfileString(sSection, sKey, sValue, sIniFile)
 
     End Sub
 
