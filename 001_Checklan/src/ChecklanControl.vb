@@ -178,8 +178,8 @@ Public Class ChecklanControl
         ' the shared Static values.
         Timer1.Enabled = False
         Dim sCheckfile As String
-        Static lCheckfile As String
-        Static LiCheckfile As String
+        Static sWriteTime As String
+        Static sLastWriteTime As String
         Dim logFile As FileInfo
         Dim sCheckfiletoday As String
         ' The name uses month, day and four-digit year, read once per pass. After midnight the
@@ -199,15 +199,15 @@ Public Class ChecklanControl
 
         sCheckfile = GetPath() & "\" & sCheckfiletoday & "-checkengine.log"
         logFile = New FileInfo(sCheckfile)
-        lCheckfile = logFile.LastWriteTime.ToString()
+        sWriteTime = logFile.LastWriteTime.ToString()
 
         ' A missing file reports its time as the 1601 file-time epoch shown in local time. When
         ' this pass and the previous one both saw that exact text, the check ends early, skipping
         ' the restart and the 60-second wait, and the saved value is left unchanged.
-        If lCheckfile = DateTime.FromFileTime(0).ToString() And LiCheckfile = DateTime.FromFileTime(0).ToString() Then
+        If sWriteTime = DateTime.FromFileTime(0).ToString() And sLastWriteTime = DateTime.FromFileTime(0).ToString() Then
             Timer1.Enabled = Not isPaused
             Exit Sub
-        ElseIf lCheckfile = DateTime.MinValue.ToString() And LiCheckfile = DateTime.MinValue.ToString() Then
+        ElseIf sWriteTime = DateTime.MinValue.ToString() And sLastWriteTime = DateTime.MinValue.ToString() Then
             Timer1.Enabled = Not isPaused
             Exit Sub
         End If
@@ -215,7 +215,7 @@ Public Class ChecklanControl
         ' Equal text means the log's write time has not moved since the previous pass, so the
         ' engine is taken to have stopped writing. On the first pass after start the saved value
         ' is Nothing, which never equals a date string, so no restart happens then.
-        If lCheckfile = LiCheckfile Then
+        If sWriteTime = sLastWriteTime Then
 
             EventLog.WriteEntry(" # Checklan Engine restarted by Checklan Log Control")
 
@@ -236,7 +236,7 @@ Public Class ChecklanControl
 
         ' FileInfo keeps the times it read on first access unless refreshed, so this stores the
         ' same value read before the sleep. The next pass compares its fresh reading against it.
-        LiCheckfile = logFile.LastWriteTime.ToString()
+        sLastWriteTime = logFile.LastWriteTime.ToString()
 
         ' The next pass starts about 60 seconds after this one ends, not on a fixed schedule, and
         ' not while the service is paused.
@@ -254,8 +254,8 @@ Public Class ChecklanControl
         Timer1.Enabled = False
 
         Dim sCheckfile As String, DBfile As FileInfo
-        Static LsCheckfile As String
-        Static LiCheckfile As String
+        Static sAccessTime As String
+        Static sLastAccessTime As String
         Dim sStopCall As String, sStartCall As String
 
         sStopCall = GetPath() & "\sc stop ""Checklan Engine"""
@@ -268,13 +268,13 @@ Public Class ChecklanControl
         sCheckfile = GetPath() & "\Databases\Schedule.mdb"
 
         DBfile = New FileInfo(sCheckfile)
-        LsCheckfile = DBfile.LastAccessTime.ToString()
-        If LsCheckfile = DateTime.FromFileTime(0).ToString() And LiCheckfile = DateTime.FromFileTime(0).ToString() Then
+        sAccessTime = DBfile.LastAccessTime.ToString()
+        If sAccessTime = DateTime.FromFileTime(0).ToString() And sLastAccessTime = DateTime.FromFileTime(0).ToString() Then
             Timer1.Enabled = Not isPaused
             Exit Sub
         End If
 
-        If LsCheckfile = LiCheckfile Then
+        If sAccessTime = sLastAccessTime Then
 
             EventLog.WriteEntry(" # Checklan Engine restarted by Checklan Lock Control")
 
@@ -290,7 +290,7 @@ Public Class ChecklanControl
         ' 300000 ms is 5 minutes.
         System.Threading.Thread.Sleep(300000)
 
-        LiCheckfile = DBfile.LastAccessTime.ToString()
+        sLastAccessTime = DBfile.LastAccessTime.ToString()
         Timer1.Enabled = Not isPaused
 
     End Sub
