@@ -27,11 +27,11 @@ namespace MigV2
         /// </summary>
         public int m_dwCookie;
         
-        public void evMigError(int a)
+        public void evMigError(int msgId)
         {
             if ((this.m_evMigErrorDelegate != null))
             {
-                this.m_evMigErrorDelegate(a);
+                this.m_evMigErrorDelegate(msgId);
                 return;
             }
         }
@@ -39,11 +39,11 @@ namespace MigV2
         /// <summary>
         /// Forwards the three arguments to the delegate unchanged and in the same order.
         /// </summary>
-        public void evMigProgress(string a, int b, int c)
+        public void evMigProgress(string msg, int total, int Part)
         {
             if ((this.m_evMigProgressDelegate != null))
             {
-                this.m_evMigProgressDelegate(a, b, c);
+                this.m_evMigProgressDelegate(msg, total, Part);
                 return;
             }
         }
@@ -70,20 +70,20 @@ namespace MigV2
         
         public int m_dwCookie;
         
-        public void evMigError(int a)
+        public void evMigError(int msgId)
         {
             if ((this.m_evMigErrorDelegate != null))
             {
-                this.m_evMigErrorDelegate(a);
+                this.m_evMigErrorDelegate(msgId);
                 return;
             }
         }
         
-        public void evMigProgress(string a, int b, int c)
+        public void evMigProgress(string msg, int total, int Part)
         {
             if ((this.m_evMigProgressDelegate != null))
             {
-                this.m_evMigProgressDelegate(a, b, c);
+                this.m_evMigProgressDelegate(msg, total, Part);
                 return;
             }
         }
@@ -112,29 +112,29 @@ namespace MigV2
         
         public int m_dwCookie;
         
-        public void evMigError(int a)
+        public void evMigError(int msgId)
         {
             if ((this.m_evMigErrorDelegate != null))
             {
-                this.m_evMigErrorDelegate(a);
+                this.m_evMigErrorDelegate(msgId);
                 return;
             }
         }
         
-        public void evMigOverallProgress(int a)
+        public void evMigOverallProgress(int Id)
         {
             if ((this.m_evMigOverallProgressDelegate != null))
             {
-                this.m_evMigOverallProgressDelegate(a);
+                this.m_evMigOverallProgressDelegate(Id);
                 return;
             }
         }
         
-        public void evMigProgress(string a, int b, int c)
+        public void evMigProgress(string msg, int total, int Part)
         {
             if ((this.m_evMigProgressDelegate != null))
             {
-                this.m_evMigProgressDelegate(a, b, c);
+                this.m_evMigProgressDelegate(msg, total, Part);
                 return;
             }
         }
@@ -162,20 +162,20 @@ namespace MigV2
         
         public int m_dwCookie;
         
-        public void evMigErrorBase(int a)
+        public void evMigErrorBase(int msgId)
         {
             if ((this.m_evMigErrorBaseDelegate != null))
             {
-                this.m_evMigErrorBaseDelegate(a);
+                this.m_evMigErrorBaseDelegate(msgId);
                 return;
             }
         }
         
-        public void evMigProgressBase(string a, int b, int c)
+        public void evMigProgressBase(string msg, int total, int Part)
         {
             if ((this.m_evMigProgressBaseDelegate != null))
             {
-                this.m_evMigProgressBaseDelegate(a, b, c);
+                this.m_evMigProgressBaseDelegate(msg, total, Part);
                 return;
             }
         }
