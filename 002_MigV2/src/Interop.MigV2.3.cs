@@ -9,7 +9,7 @@ namespace MigV2
 	
 	/// <IID>{80A922D5-00B2-11D2-A813-00805F9FDEC9}</IID>
 	[ComImport()]
-	[TypeLibType(((short)(4304)))]
+	[TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[ComConversionLoss()]
 	[Guid("80A922D5-00B2-11D2-A813-00805F9FDEC9")]
 	public interface _MigBase
@@ -198,7 +198,7 @@ namespace MigV2
 	
 	/// <IID>{80A922DB-00B2-11D2-A813-00805F9FDEC9}</IID>
 	[ComImport()]
-	[TypeLibType(((short)(4304)))]
+	[TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[Guid("80A922DB-00B2-11D2-A813-00805F9FDEC9")]
 	public interface _MigOpsV1
 	{
@@ -227,7 +227,7 @@ namespace MigV2
 	
 	/// <IID>{80A922D9-00B2-11D2-A813-00805F9FDEC9}</IID>
 	[ComImport()]
-	[TypeLibType(((short)(4304)))]
+	[TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[Guid("80A922D9-00B2-11D2-A813-00805F9FDEC9")]
 	public interface _MigOpsV2
 	{
@@ -288,7 +288,7 @@ namespace MigV2
 	
 	/// <IID>{80A922CE-00B2-11D2-A813-00805F9FDEC9}</IID>
 	[ComImport()]
-	[TypeLibType(((short)(4304)))]
+	[TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[DefaultMember("Name")]
 	[Guid("80A922CE-00B2-11D2-A813-00805F9FDEC9")]
 	public interface _MigSchema
@@ -309,7 +309,7 @@ namespace MigV2
 	
 	/// <IID>{80A922CF-00B2-11D2-A813-00805F9FDEC9}</IID>
 	[ComImport()]
-	[TypeLibType(((short)(4304)))]
+	[TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[Guid("80A922CF-00B2-11D2-A813-00805F9FDEC9")]
 	public interface _MigSchemaCol
 	{
@@ -336,7 +336,7 @@ namespace MigV2
 	
 	/// <IID>{80A922D1-00B2-11D2-A813-00805F9FDEC9}</IID>
 	[ComImport()]
-	[TypeLibType(((short)(4304)))]
+	[TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
 	[Guid("80A922D1-00B2-11D2-A813-00805F9FDEC9")]
 	public interface _MigSchemaTbl
 	{
